@@ -31,6 +31,18 @@ Public Class Form5
 
 #End Region
 
+    ''' <summary>
+    ''' Arguments: assembly file, type name, method name (public or private, instance or shared).
+    ''' </summary>
+    <STAThread()> _
+    Public Shared Sub Main(ByVal args() As String)
+        Dim ThisType As Type = [Assembly].LoadFrom(args(0)).GetType(args(1), True)
+        Dim f As New Form5()
+        f.SetupForInvoke(ThisType.GetMethod(args(2), BindingFlags.Public Or BindingFlags.NonPublic _
+            Or BindingFlags.Instance Or BindingFlags.Static))
+        f.ShowDialog()
+    End Sub
+
     Sub SetupForInvoke(ByVal Method As MethodInfo)
         ThisMethod = Method
         parms = ThisMethod.GetParameters()

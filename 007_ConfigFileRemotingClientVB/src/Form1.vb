@@ -25,7 +25,7 @@ Partial Public Class Form1 : Inherits System.Windows.Forms.Form
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim MyNewObjectHandle As [Class1] = New [Class1]
+        Dim MyNewObjectHandle As RemotingTimeProvider = New RemotingTimeProvider
         ' The checkbox is read at each click, so every call uses the current choice.
         Label1.Text = MyNewObjectHandle.GetTime(CheckBox1.Checked)
     End Sub
