@@ -1,0 +1,27 @@
+/*
+ * Stand-in for the host program that the remoting samples' servers ran in.
+ * RemotingHost.exe <server.config> [<type, assembly> <uri>]...
+ * Applies the configuration file, publishes one instance of each named type at its uri, says that
+ * it is serving, and serves until it is stopped.
+ */
+using System;
+using System.Runtime.Remoting;
+using System.Threading;
+
+namespace RemotingHost
+{
+    public class Program
+    {
+        static void Main(string[] args)
+        {
+            RemotingConfiguration.Configure(args[0], false);
+            for (int i = 1; i + 1 < args.Length; i += 2)
+            {
+                object published = Activator.CreateInstance(Type.GetType(args[i], true));
+                RemotingServices.Marshal((MarshalByRefObject)published, args[i + 1]);
+            }
+            Console.WriteLine("Serving " + args[0]);
+            Thread.Sleep(Timeout.Infinite);
+        }
+    }
+}
