@@ -6,6 +6,7 @@
  */
 using System;
 using System.Runtime.Remoting;
+using System.Runtime.Remoting.Lifetime;
 using System.Threading;
 
 namespace RemotingHost
@@ -19,6 +20,8 @@ namespace RemotingHost
             {
                 object published = Activator.CreateInstance(Type.GetType(args[i], true));
                 RemotingServices.Marshal((MarshalByRefObject)published, args[i + 1]);
+                // Renews its lease, so the published object lives as long as the host serves.
+                new ClientSponsor().Register((MarshalByRefObject)published);
             }
             Console.WriteLine("Serving " + args[0]);
             Thread.Sleep(Timeout.Infinite);
