@@ -15,8 +15,8 @@ Partial Public Class Form1 : Inherits System.Windows.Forms.Form
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim nOpenDialog As OpenFileDialog = New OpenFileDialog()
         If nOpenDialog.ShowDialog() = DialogResult.OK Then
-        ' Must run before Button2_Click, because the New Class1 there reaches the remote object
-        ' only for types this configuration file registers.
+        ' Must run before Button2_Click, because the New RemotingTimeProvider there reaches the
+        ' remote object only for types this configuration file registers.
         RemotingConfiguration.Configure(nOpenDialog.FileName)
         End If
         ' Disabling Register and enabling GetTime makes the user follow that order.
