@@ -18,10 +18,10 @@ Partial Public Class Form1 : Inherits System.Windows.Forms.Form
         ' Must run before Button2_Click, because the New RemotingTimeProvider there reaches the
         ' remote object only for types this configuration file registers.
         RemotingConfiguration.Configure(nOpenDialog.FileName)
-        End If
         ' Disabling Register and enabling GetTime makes the user follow that order.
         Button1.Enabled = False
         Button2.Enabled = True    
+        End If
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click

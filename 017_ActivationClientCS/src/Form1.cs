@@ -321,12 +321,14 @@ namespace ActivationClientCS {
                 // for those types can yield remote proxies instead of local objects. A cancelled
                 // dialog skips this step.
                 RemotingConfiguration.Configure(OpenFileDialog1.FileName);
-           }
-           // The Create buttons are enabled whether or not a file was chosen.
+                // The types are now registered, and a second Configure of them would throw.
+                Button1.Enabled = false;
+           // The Create buttons are enabled only once a file is applied.
            Button8.Enabled  = true;
            Button11.Enabled = true;
            Button12.Enabled = true;
            Button13.Enabled = true;
+           }
         }
 
         private void Button11_Click(object sender, System.EventArgs e) {

@@ -1,5 +1,6 @@
 using System;
 using System.IO;
+using System.Linq;
 using System.Runtime.Remoting;
 using System.Windows.Forms;
 using Xunit;
@@ -85,7 +86,7 @@ namespace CSharpTests
         public void ActivationClientFollowsEachKindsRules(string create, string set, string get, bool keptAfterSet, bool keptAfterNewCreate, string initial)
         {
             var form = new ActivationClientCS.Form1();
-            var text = (TextBox)typeof(ActivationClientCS.Form1).GetField("TextBox1", Private).GetValue(form);
+            var text = Field<TextBox>(form, "TextBox1");
             Click(form, create);
             text.Text = "Set through " + set;
             Click(form, set);
@@ -95,6 +96,47 @@ namespace CSharpTests
             Click(form, create);
             Click(form, get);
             Assert.Equal(keptAfterNewCreate ? "Set through " + set : initial, text.Text);
+        }
+
+        // Register: a cancelled dialog changes nothing; a chosen file is applied, Create is enabled
+        // and Register disabled, as a second Configure of the same types would throw.
+        [Fact]
+        public void ActivationClientRegistersOnlyAChosenFileAndOnlyOnce()
+        {
+            var form = new ActivationClientCS.Form1();
+            Register(form, null);
+            Assert.True(Field<Button>(form, "Button1").Enabled);
+            Assert.False(Field<Button>(form, "Button11").Enabled);
+            Register(form, typeof(ActivationClientCS.Form1).Assembly.Location + ".config");
+            Assert.False(Field<Button>(form, "Button1").Enabled);
+            Assert.True(Field<Button>(form, "Button11").Enabled);
+        }
+
+        // Clicks Register and answers its file dialog: cancels it, or opens the named file.
+        static void Register(Form form, string fileName)
+        {
+            var answer = new Timer { Interval = 100 };
+            answer.Tick += delegate
+            {
+                Form dialog = Application.OpenForms.Cast<Form>().FirstOrDefault(open => open.Modal);
+                if (dialog == null) return;
+                answer.Stop();
+                if (fileName == null)
+                {
+                    dialog.Close();
+                    return;
+                }
+                dialog.ActiveControl.Text = fileName;
+                ((Button)dialog.AcceptButton).PerformClick();
+            };
+            answer.Start();
+            Click(form, "Button1");
+            answer.Dispose();
+        }
+
+        static T Field<T>(Form form, string name)
+        {
+            return (T)form.GetType().GetField(name, Private).GetValue(form);
         }
 
         const System.Reflection.BindingFlags Private = System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance;

@@ -53,6 +53,23 @@ Public Class RemotingTests
         Assert.True(RemotingServices.IsTransparentProxy(New ConfigFileRemotingObjectVB.RemotingTimeProvider()))
     End Sub
 
+    ' Cancelling Register's file dialog applies nothing, so Register stays on and GetTime off.
+    <Fact>
+    Public Sub ConfigFileClientKeepsRegisterWhenTheDialogIsCancelled()
+        Dim Client As New ConfigFileRemotingClientVB.Form1()
+        Dim Closer As New System.Windows.Forms.Timer() With {.Interval = 100}
+        AddHandler Closer.Tick, Sub()
+                                    For Each Dialog As Form In Application.OpenForms.OfType(Of Form)().Where(Function(Open) Open.Modal).ToArray()
+                                        Dialog.Close()
+                                    Next
+                                End Sub
+        Closer.Start()
+        GetType(ConfigFileRemotingClientVB.Form1).GetMethod("Button1_Click", Hidden).Invoke(Client, New Object() {Nothing, EventArgs.Empty})
+        Closer.Dispose()
+        Assert.True(Client.Controls("Button1").Enabled)
+        Assert.False(Client.Controls("Button2").Enabled)
+    End Sub
+
     ' 019 through its example's client configuration: shared kinds keep what was set for every
     ' proxy, single-call objects never keep it, client-activated objects keep it per instance.
     <Fact>
