@@ -49,12 +49,22 @@ namespace SimplestEventComponentVB
             Ticker = new System.Threading.Timer(new System.Threading.TimerCallback(TimerExpired), null, 5000, 5000);
         }
 
+        // Disposing the component stops the timer, so no tick follows.
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+                Ticker.Dispose();
+            base.Dispose(disposing);
+        }
+
         // Every 5 seconds, the Sub processes the Event by calling the subscribed event handlers.
         public void TimerExpired(object state)
         {
-            // A null field means no subscribers, and invoking it would throw.
-            if (SomethingHappenedEvent != null)
-                SomethingHappenedEvent(DateAndTime.Now);
+            // Read once, as the last subscriber may leave on another thread; null means no
+            // subscribers, and invoking it would throw.
+            SomethingHappenedEventHandler handler = SomethingHappenedEvent;
+            if (handler != null)
+                handler(DateAndTime.Now);
         }
     }
 }

@@ -26,6 +26,14 @@ namespace SimplestEventComponentCS
             Ticker = new Timer(TimerExpired, null, 5000, 5000);
         }
 
+        // Disposing the component stops the timer, so no tick follows.
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+                Ticker.Dispose();
+            base.Dispose(disposing);
+        }
+
         public event SomethingHappenedEventHandler SomethingHappened
         {
             // Synchronized locks on this instance, so simultaneous add and remove calls cannot

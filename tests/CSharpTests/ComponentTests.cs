@@ -64,6 +64,16 @@ namespace CSharpTests
         }
 
         [Fact]
+        public void Class1EventVBRaisesNothingOnceDisposed()
+        {
+            var component = new SimplestEventComponentVB.Class1EventVB();
+            var raised = new ManualResetEvent(false);
+            component.SomethingHappened += WhenItHappened => raised.Set();
+            component.Dispose();
+            Assert.False(raised.WaitOne(6000), "raised after Dispose");
+        }
+
+        [Fact]
         public void ATickWithNoSubscriberRaisesNothing()
         {
             new SimplestEventComponentVB.Class1EventVB().TimerExpired(null);
