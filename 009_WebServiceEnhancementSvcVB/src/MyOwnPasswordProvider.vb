@@ -8,11 +8,12 @@ Public Class MyOwnPasswordProvider
     Implements IPasswordProvider
 
     Public Function GetPassword(token As UsernameToken) As String Implements IPasswordProvider.GetPassword
-        ' The lookup ignores the username, so every user gets the same password.
+        ' Each user's password is the appSettings entry of web.config named by the user; an
+        ' unknown user gets Nothing.
         Return MyOwnPretendToLookUpPassword(token.Username)
     End Function
 
     Private Function MyOwnPretendToLookUpPassword(name As String)
-        Return "Fido"
+        Return System.Configuration.ConfigurationManager.AppSettings(name)
     End Function 'MyOwnPretendToLookUpPassword
 End Class 'MyOwnPasswordProvider

@@ -26,10 +26,11 @@ Public Class WebTests
         Assert.Equal(DateTime.Parse(LongForm).ToShortTimeString(), ShortForm)
     End Sub
 
+    ' Each user's password comes from the settings (the tests' App.config); a user without one has none.
     <Fact>
-    Public Sub PasswordProviderGivesOnePasswordWhateverTheUserName()
+    Public Sub PasswordProviderLooksUpEachUsersOwnPassword()
         Dim Provider As New WebServiceEnhancementSvcVB.MyOwnPasswordProvider()
         Assert.Equal("Fido", Provider.GetPassword(New UsernameToken("alice")))
-        Assert.Equal("Fido", Provider.GetPassword(New UsernameToken("bob")))
+        Assert.Null(Provider.GetPassword(New UsernameToken("bob")))
     End Sub
 End Class
