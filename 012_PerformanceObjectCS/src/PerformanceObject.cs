@@ -16,9 +16,7 @@ namespace PerformanceObjectCS
 		public byte[] ReturnByteArrayOfSpecifiedSize(int size)
         {
 			// A negative size throws OverflowException; zero yields an empty array.
-			byte[] byteArr1 = new byte[size];
-
-            return byteArr1;
+			return new byte[size];
 		}
 	}
 }
