@@ -16,10 +16,8 @@ namespace SharedAssemblyComponentCS
 		public string GetTime(bool ShowSeconds)
 		{
 			AssemblyName aName;
-			Assembly srr;
 
-			srr=Assembly.GetExecutingAssembly();
-			aName = srr.GetName();
+			aName = Assembly.GetExecutingAssembly().GetName();
 
 			// Only this branch adds the code base; the short form omits it.
 			if (ShowSeconds==true)
