@@ -10,10 +10,10 @@ Public Class MyOwnPasswordProvider
     Public Function GetPassword(token As UsernameToken) As String Implements IPasswordProvider.GetPassword
         ' Each user's password is the appSettings entry of web.config named by the user; an
         ' unknown user gets Nothing.
-        Return MyOwnPretendToLookUpPassword(token.Username)
+        Return MyOwnLookUpPassword(token.Username)
     End Function
 
-    Private Function MyOwnPretendToLookUpPassword(name As String)
+    Private Function MyOwnLookUpPassword(name As String)
         Return System.Configuration.ConfigurationManager.AppSettings(name)
-    End Function 'MyOwnPretendToLookUpPassword
+    End Function 'MyOwnLookUpPassword
 End Class 'MyOwnPasswordProvider
