@@ -18,10 +18,10 @@ namespace RemotingHost
             RemotingConfiguration.Configure(args[0], false);
             for (int i = 1; i + 1 < args.Length; i += 2)
             {
-                object published = Activator.CreateInstance(Type.GetType(args[i], true));
-                RemotingServices.Marshal((MarshalByRefObject)published, args[i + 1]);
+                MarshalByRefObject published = (MarshalByRefObject)Activator.CreateInstance(Type.GetType(args[i], true));
+                RemotingServices.Marshal(published, args[i + 1]);
                 // Renews its lease, so the published object lives as long as the host serves.
-                new ClientSponsor().Register((MarshalByRefObject)published);
+                new ClientSponsor().Register(published);
             }
             Console.WriteLine("Serving " + args[0]);
             Thread.Sleep(Timeout.Infinite);
